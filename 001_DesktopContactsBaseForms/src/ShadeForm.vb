@@ -176,7 +176,7 @@ Public Class ShadeForm
     Protected Sub timerFadeAdvancement_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerFadeAdvancement.Tick
         Height -= intSpeed
         RaiseEvent Resized(Me)
-        If Height = 2 Then
+        If Height <= 2 Then
             timerFadeAdvancement.Enabled = False
             Me.Opacity = 0
             RaiseEvent Opacified(Me)

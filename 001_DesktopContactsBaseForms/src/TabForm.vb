@@ -32,9 +32,11 @@ Partial Public Class TabForm
     Public Sub New()
         InitializeComponent()
         AddHandler Me.Load, AddressOf frmTab_Load
+        collTabs.Add(Me)
     End Sub
 
     Private boolConfigShown As Boolean = False
+    Private strFontPath As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\TabFont.xml"
 
     Public Declare Function GetWindowLong Lib "user32.dll" (ByVal hWnd As Integer, ByVal nIndex As Integer) As Integer
 
@@ -81,6 +83,13 @@ Partial Public Class TabForm
     ''' Unless boolAllowExit is set, every close request is cancelled. When it is set,
     ''' Environment.Exit ends the whole process, not just this tab.
     ''' </summary>
+    ''' <summary>
+    ''' Shows the paired shade, so its own load places it before the tab is placed under it.
+    ''' </summary>
+    Private Sub frmTab_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        frmShade.Show()
+    End Sub
+
     Private Sub frmTab_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'Closes the application when the form is closed
         If boolAllowExit = True Then
@@ -224,14 +233,15 @@ Partial Public Class TabForm
     End Sub
 
     ''' <summary>
-    ''' FileMode.Open throws if TabFont.xml is missing from the roaming AppData folder, so GoLighter
-    ''' and GoDarker throw as well.
+    ''' Applies the font saved in TabFont.xml in the roaming AppData folder to the caption; without
+    ''' the file the caption keeps its font.
     ''' </summary>
     Private Sub LoadFont()
         'loads the config file
-        Dim fsConfig As New System.IO.FileStream(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\TabFont.xml", IO.FileMode.Open)
+        If Not IO.File.Exists(strFontPath) Then Return
+        Dim fsConfig As New System.IO.FileStream(strFontPath, IO.FileMode.Open)
         Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
-
+        Label1.Font = CType(bf.Deserialize(fsConfig), Font)
         fsConfig.Close()
     End Sub
 
@@ -254,7 +264,20 @@ Partial Public Class TabForm
         RaiseEvent TabGoToTop()
     End Sub
 
+    ''' <summary>
+    ''' The font picked here is saved to TabFont.xml and every tab reloads its config; Cancel
+    ''' changes nothing.
+    ''' </summary>
     Private Sub tsmConfigure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmConfigure.Click
+        Dim dlgFont As New FontDialog
+        dlgFont.Font = Label1.Font
+        If dlgFont.ShowDialog() <> DialogResult.OK Then Return
+        Dim fsConfig As New System.IO.FileStream(strFontPath, IO.FileMode.Create)
+        Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        bf.Serialize(fsConfig, dlgFont.Font)
+        fsConfig.Close()
+        boolConfigShown = True
+        RaiseEvent ResetConfig()
     End Sub
 
     Public Sub LoadConfig()

@@ -8,8 +8,8 @@ Class Start
     ''' These are untyped, so every member call on the panels is late-bound and a missing member
     ''' fails only at run time.
     ''' </summary>
-    WithEvents tabContacts
-    WithEvents tabNotes
+    WithEvents tabContacts As Object
+    WithEvents tabNotes As Object
 
     Dim intNextLeft As Integer
 
@@ -23,6 +23,11 @@ Class Start
             Dim deleIncrementProgress As New ThreadStart(AddressOf ShowTabContacts)
             Dim thrIncrementProgress As New Thread(deleIncrementProgress)
             thrIncrementProgress.Start()
+            ' Under Mono, text is measured on one thread at a time, so the notes tab is made once the
+            ' contacts tab is up.
+            Do While tabContacts Is Nothing OrElse Not tabContacts.Visible
+                Thread.Sleep(50)
+            Loop
         End If
 
         If System.Configuration.ConfigurationManager.AppSettings("ShowNotes") = "True" Then
@@ -46,6 +51,8 @@ Class Start
         arrEvents(1).AddEventHandler(tabContacts, System.Delegate.CreateDelegate(arrEvents(1).EventHandlerType, Me, "LoadConfigs"))
 
         tabContacts.CheckForIllegalCrossThreadCalls = False
+
+        System.Windows.Forms.Application.Run(tabContacts)
     End Sub
 
     Sub ShowTabNotes()
