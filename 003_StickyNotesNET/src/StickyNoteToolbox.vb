@@ -12,8 +12,9 @@ Module StickyNoteToolbox
     ''' <summary>
     ''' Each call opens a separate note window, and nothing keeps a reference to it.
     ''' </summary>
-    Public Function CreateQuickSticky()
+    Public Function CreateQuickSticky(Optional ByVal strText As String = "")
         Dim temp As New frmSticky
+        temp.txtStickyNote.Text = strText
         temp.Show()
         Return 0
     End Function
@@ -21,6 +22,19 @@ Module StickyNoteToolbox
 
         ReadStickies()
 
+    End Sub
+
+    ''' <summary>
+    ''' Writes the text of every open note, separated by form feeds; empty notes are left out.
+    ''' </summary>
+    Public Sub SaveStickyNotes()
+        Dim strTexts As New List(Of String)
+        For Each frmOpen As Form In Application.OpenForms
+            If TypeOf frmOpen Is frmSticky AndAlso CType(frmOpen, frmSticky).txtStickyNote.Text <> "" Then
+                strTexts.Add(CType(frmOpen, frmSticky).txtStickyNote.Text)
+            End If
+        Next
+        IO.File.WriteAllText(StickyPath, String.Join(vbFormFeed, strTexts))
     End Sub
 
     Private Function ReadStickies()
@@ -36,6 +50,12 @@ Module StickyNoteToolbox
         End If
 
         Dim stickies As New StreamReader(StickyPath)
+        RestoredStickies = stickies.ReadToEnd().Split(New String() {vbFormFeed}, StringSplitOptions.RemoveEmptyEntries)
+        intNoteNumber = RestoredStickies.Length
+        For Each strSticky As String In RestoredStickies
+            CreateQuickSticky(strSticky)
+        Next
+        stickies.Close()
         ReadStickies = 0
         Exit Function
 ErrorHandler:

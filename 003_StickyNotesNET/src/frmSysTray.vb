@@ -6,6 +6,8 @@ Public Class frmSysTray
         Me.Visible = True
 
         CreateQuickSticky() 'did this one first so it will pop up over anything else.
+        CreateAgendaForm()
+        RestoreStickyNotes()
         Dim tempProcess As New Process()
         ' The companion program must sit next to this executable, or Process.Start throws.
         Diagnostics.Process.Start(Application.StartupPath + "\\" + "Startup Project.exe")
@@ -24,7 +26,9 @@ Public Class frmSysTray
 
     End Sub
     Private Sub DoEnd()
-        ' End stops the application at once, so open notes close without their events.
+        ' End stops the application at once, so open notes close without their events: their
+        ' texts are saved first.
+        SaveStickyNotes()
         Me.Dispose()
         End
     End Sub
