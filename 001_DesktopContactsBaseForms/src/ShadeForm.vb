@@ -176,7 +176,9 @@ Public Class ShadeForm
     Protected Sub timerFadeAdvancement_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerFadeAdvancement.Tick
         Height -= intSpeed
         RaiseEvent Resized(Me)
-        If Height <= 2 Then
+        ' The retract stops once 2 pixels or less of the client area are left, whatever frame
+        ' the platform adds (Mono frames a form whose ShowIcon is False).
+        If ClientSize.Height <= 2 Then
             timerFadeAdvancement.Enabled = False
             Me.Opacity = 0
             RaiseEvent Opacified(Me)

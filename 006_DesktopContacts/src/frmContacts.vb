@@ -1,24 +1,27 @@
 Imports DesktopContactsBaseForms
 Public Class frmContacts
     Inherits ShadeForm
+    Dim boolLocalLoaded As Boolean = False
     Dim strPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\contacts.xml"
 
     Private Sub frmContacts_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.NewHeight = 362
         If IO.File.Exists(strPath) Then
-            Dim tblContacts As New DataTable
+            Dim tblContacts As New DataTable("Contact")
             tblContacts.ReadXml(strPath)
             For Each rowContact As DataRow In tblContacts.Rows
                 grdContacts.Rows.Add(rowContact.ItemArray)
             Next
         End If
+        boolLocalLoaded = True
     End Sub
 
     ''' <summary>
     ''' The list is written after each change, since Exit on another tab ends the process without
-    ''' closing this shade, and again when it closes.
+    ''' closing this shade, and again when it closes; never before it is read.
     ''' </summary>
-    Private Sub SaveContacts() Handles grdContacts.CellEndEdit, grdContacts.UserDeletedRow, Me.FormClosing
+    Private Sub SaveContacts() Handles grdContacts.CellValueChanged, grdContacts.UserDeletedRow, Me.FormClosing
+        If Not boolLocalLoaded Then Return
         Dim tblContacts As New DataTable("Contact")
         For Each colContact As DataGridViewColumn In grdContacts.Columns
             tblContacts.Columns.Add(colContact.HeaderText)
