@@ -10,7 +10,7 @@ using RichTextBoxExtended;
 
 public class RichTextBoxExtendedTests : IDisposable
 {
-    private readonly Form host = new Form { StartPosition = FormStartPosition.Manual, Location = new Point(100, 100), Size = new Size(600, 400) };
+    private readonly Form host = new Form { StartPosition = FormStartPosition.Manual, Location = new Point(20, 470), Size = new Size(600, 300), TopMost = true };
     private readonly Editor editor = new Editor { Dock = DockStyle.Fill, StampColor = Color.Blue, StampAction = StampActions.EditedBy };
 
     public RichTextBoxExtendedTests()
