@@ -80,16 +80,16 @@ Partial Public Class TabForm
 
 
     ''' <summary>
-    ''' Unless boolAllowExit is set, every close request is cancelled. When it is set,
-    ''' Environment.Exit ends the whole process, not just this tab.
-    ''' </summary>
-    ''' <summary>
     ''' Shows the paired shade, so its own load places it before the tab is placed under it.
     ''' </summary>
     Private Sub frmTab_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
         frmShade.Show()
     End Sub
 
+    ''' <summary>
+    ''' Unless boolAllowExit is set, every close request is cancelled. When it is set,
+    ''' Environment.Exit ends the whole process, not just this tab.
+    ''' </summary>
     Private Sub frmTab_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'Closes the application when the form is closed
         If boolAllowExit = True Then

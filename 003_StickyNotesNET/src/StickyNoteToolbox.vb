@@ -29,9 +29,9 @@ Module StickyNoteToolbox
     ''' </summary>
     Public Sub SaveStickyNotes()
         Dim strTexts As New List(Of String)
-        For Each frmOpen As Form In Application.OpenForms
-            If TypeOf frmOpen Is frmSticky AndAlso CType(frmOpen, frmSticky).txtStickyNote.Text <> "" Then
-                strTexts.Add(CType(frmOpen, frmSticky).txtStickyNote.Text)
+        For Each frmNote As frmSticky In Application.OpenForms.OfType(Of frmSticky)()
+            If frmNote.txtStickyNote.Text <> "" Then
+                strTexts.Add(frmNote.txtStickyNote.Text)
             End If
         Next
         IO.File.WriteAllText(StickyPath, String.Join(vbFormFeed, strTexts))
