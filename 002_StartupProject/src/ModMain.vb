@@ -3,7 +3,7 @@ Imports Microsoft.VisualBasic
 Module ModMain
 
     ''' <summary>
-    ''' Start.Main returns as soon as the panel threads are started.
+    ''' Start.Main makes the enabled tabs and runs their message loop on this thread.
     ''' </summary>
     Public Sub Main()
         Dim strApp As Start

@@ -19,21 +19,14 @@ Class Start
     Sub Main()
 
         ' Only the exact string "True" enables a panel; a missing key or any other value skips it.
+        ' Both tabs are made and run on this thread, in one message loop: contacts first, so the notes
+        ' tab can be placed by it.
         If System.Configuration.ConfigurationManager.AppSettings("ShowContacts") = "True" Then
-            Dim deleIncrementProgress As New ThreadStart(AddressOf ShowTabContacts)
-            Dim thrIncrementProgress As New Thread(deleIncrementProgress)
-            thrIncrementProgress.Start()
-            ' Under Mono, text is measured on one thread at a time, so the notes tab is made once the
-            ' contacts tab is up.
-            Do While tabContacts Is Nothing OrElse Not tabContacts.Visible
-                Thread.Sleep(50)
-            Loop
+            ShowTabContacts()
         End If
 
         If System.Configuration.ConfigurationManager.AppSettings("ShowNotes") = "True" Then
-            Dim deleIncrementProgress As New ThreadStart(AddressOf ShowTabNotes)
-            Dim thrIncrementProgress As New Thread(deleIncrementProgress)
-            thrIncrementProgress.Start()
+            ShowTabNotes()
         End If
 
     End Sub
@@ -52,7 +45,12 @@ Class Start
 
         tabContacts.CheckForIllegalCrossThreadCalls = False
 
-        System.Windows.Forms.Application.Run(tabContacts)
+        ' The notes tab's message loop serves this tab too; without it, this tab runs the loop.
+        If System.Configuration.ConfigurationManager.AppSettings("ShowNotes") = "True" Then
+            tabContacts.Show()
+        Else
+            System.Windows.Forms.Application.Run(tabContacts)
+        End If
     End Sub
 
     Sub ShowTabNotes()
@@ -69,8 +67,8 @@ Class Start
         arrEvents(2) = tabNotes.GetType().GetEvent("ResetConfig")
         arrEvents(2).AddEventHandler(tabNotes, System.Delegate.CreateDelegate(arrEvents(2).EventHandlerType, Me, "LoadConfigs"))
 
-        ' Yields once so the contacts thread may have created its panel before the position check
-        ' below.
+        ' Yields once; the contacts tab, when shown, was already made on this thread, before the
+        ' position check below.
         Thread.Sleep(0)
 
         tabNotes.CheckForIllegalCrossThreadCalls = False
@@ -81,7 +79,7 @@ Class Start
             tabNotes.Left = intNextLeft
         End If
 
-        ' Blocks this thread until the notes panel closes.
+        ' Blocks this thread until the notes panel closes; the loop serves the contacts tab too.
         System.Windows.Forms.Application.Run(tabNotes)
 
     End Sub

@@ -2,34 +2,36 @@ Imports System.Reflection
 Imports DesktopContactsBaseForms
 
 ''' <summary>
-''' Test helpers: the two desktop tabs made and joined to a Start the way Start.Main does, once,
-''' on the test thread; waiting on the message loop; answering the next modal dialog.
+''' Test helpers: the two desktop tabs made, shown and run by Start.Main, once, on the test thread;
+''' waiting on the message loop; answering the next modal dialog.
 ''' </summary>
 Module Desktop
     Private objStart As Object
     Public tabNotes As TabForm
     Public tabContacts As TabForm
 
+    ''' <summary>
+    ''' Once Start's message loop runs, it is ended through its context (Mono keeps it on the form),
+    ''' which leaves the tabs open for the tests.
+    ''' </summary>
     Public Sub StartTabs()
         If objStart IsNot Nothing Then Return
         objStart = New Startup_Project.Start()
-        tabContacts = Join("Desktop Contacts.dll", "Desktop_Contacts.frmTabContacts", "tabContacts")
-        tabNotes = Join("Desktop Notes.dll", "Desktop_Notes.frmTabNotes", "tabNotes")
-        tabContacts.Show()
-        tabNotes.Show()
+        Dim tmrStarted As New Timer With {.Interval = 100}
+        AddHandler tmrStarted.Tick, Sub()
+                                        If StartedTab("tabNotes") Is Nothing Then Return
+                                        tmrStarted.Dispose()
+                                        CType(GetType(Form).GetField("context", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(StartedTab("tabNotes")), ApplicationContext).ExitThread()
+                                    End Sub
+        tmrStarted.Start()
+        objStart.Main()
+        tabContacts = StartedTab("tabContacts")
+        tabNotes = StartedTab("tabNotes")
         Pump(500)
     End Sub
 
-    ''' <summary>As Start.ShowTabContacts and ShowTabNotes do, but the tab is shown on this thread.</summary>
-    Private Function Join(ByVal strFile As String, ByVal strType As String, ByVal strField As String) As TabForm
-        Dim objTab As Object = [Assembly].LoadFrom(strFile).CreateInstance(strType, True)
-        objStart.GetType().GetProperty(strField, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(objStart, objTab)
-        For Each strEvent As String In {"TabGoToTop", "ResetConfig"}
-            Dim evtTab As EventInfo = objTab.GetType().GetEvent(strEvent)
-            Dim strHandler As String = If(strEvent = "TabGoToTop", strField & "_TabGoToTop", "LoadConfigs")
-            evtTab.AddEventHandler(objTab, [Delegate].CreateDelegate(evtTab.EventHandlerType, objStart, strHandler))
-        Next
-        Return CType(objTab, TabForm)
+    Private Function StartedTab(ByVal strField As String) As TabForm
+        Return CType(objStart.GetType().GetProperty(strField, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objStart), TabForm)
     End Function
 
     Public Sub Pump(ByVal intMilliseconds As Integer)

@@ -8,6 +8,12 @@ Public Class TabTests
     End Sub
 
     <Fact>
+    Public Sub StartMakesAndRunsBothTabsOnItsOwnThread()
+        Assert.False(tabContacts.InvokeRequired)
+        Assert.False(tabNotes.InvokeRequired)
+    End Sub
+
+    <Fact>
     Public Sub NotesShadeRetractsWhenLeftAndExpandsWhenItsTabIsClicked()
         Dim frmShade As ShadeForm = tabNotes.objShadeForm
         Assert.Equal(frmShade.Right - 175 - 65, tabNotes.Left)
