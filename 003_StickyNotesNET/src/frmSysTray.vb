@@ -29,6 +29,9 @@ Public Class frmSysTray
         ' End stops the application at once, so open notes close without their events: their
         ' texts are saved first.
         SaveStickyNotes()
+        ' Under Mono the tray icon is not in components, so the form's Dispose would leave it to a
+        ' finalizer that can't remove it after End; on .NET the container disposes it again, harmlessly.
+        sysTray.Dispose()
         Me.Dispose()
         End
     End Sub

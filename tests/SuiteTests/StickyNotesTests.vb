@@ -15,6 +15,7 @@ Public Class TrayFixture
 
     ''' <summary>Mono's tray icon must go while the display is still open.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        frmTray.sysTray.Dispose()
         frmTray.Dispose()
     End Sub
 End Class
