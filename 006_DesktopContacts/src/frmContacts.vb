@@ -18,10 +18,11 @@ Public Class frmContacts
 
     ''' <summary>
     ''' The list is written after each change, since Exit on another tab ends the process without
-    ''' closing this shade, and again when it closes; never before it is read.
+    ''' closing this shade, and again when it closes; never before it is read, nor as it is disposed,
+    ''' which empties the grid.
     ''' </summary>
-    Private Sub SaveContacts() Handles grdContacts.CellValueChanged, grdContacts.UserDeletedRow, Me.FormClosing
-        If Not boolLocalLoaded Then Return
+    Private Sub SaveContacts() Handles grdContacts.CellValueChanged, grdContacts.UserAddedRow, grdContacts.RowsRemoved, Me.FormClosing
+        If Not boolLocalLoaded OrElse Disposing Then Return
         Dim tblContacts As New DataTable("Contact")
         For Each colContact As DataGridViewColumn In grdContacts.Columns
             tblContacts.Columns.Add(colContact.HeaderText)
@@ -35,6 +36,8 @@ Public Class frmContacts
     End Sub
 
     Private Sub grdContacts_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdContacts.MouseEnter
+        Me.Activate()
+        grdContacts.Focus()
         MyBase.Form1_MouseEntered(sender, e)
     End Sub
 

@@ -1,6 +1,8 @@
 Imports DesktopContactsBaseForms
 
 Public Class ContactsTests
+    Private ReadOnly strPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "contacts.xml")
+
     Public Sub New()
         StartTabs()
     End Sub
@@ -21,7 +23,6 @@ Public Class ContactsTests
 
     <Fact>
     Public Sub ContactsTypedIntoTheListAreSavedAtOnceAndReadBack()
-        Dim strPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "contacts.xml")
         Dim grdContacts As DataGridView = CType(tabContacts.objShadeForm.Controls(0), DataGridView)
         Dim strName As String = "Ann " & Guid.NewGuid().ToString()
         Dim intRow As Integer = grdContacts.Rows.Add("", "555 0100", "ann@example.org")
@@ -37,5 +38,20 @@ Public Class ContactsTests
         Dim grdRestarted As DataGridView = CType(frmRestarted.Controls(0), DataGridView)
         Assert.Contains(strName, grdRestarted.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
         CType(frmRestarted, ShadeForm).Close()
+        Assert.Contains(strName, IO.File.ReadAllText(strPath))
+    End Sub
+
+    <Fact>
+    Public Sub AContactDeletedWithTheDeleteKeyIsGoneFromTheFile()
+        Dim grdContacts As DataGridView = CType(tabContacts.objShadeForm.Controls(0), DataGridView)
+        Dim strName As String = "Bo " & Guid.NewGuid().ToString()
+        Dim intRow As Integer = grdContacts.Rows.Add()
+        grdContacts.Rows(intRow).Cells(0).Value = strName
+        Assert.Contains(strName, IO.File.ReadAllText(strPath))
+
+        grdContacts.ClearSelection()
+        grdContacts.Rows(intRow).Selected = True
+        GetType(DataGridView).GetMethod("ProcessDeleteKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grdContacts, {Keys.Delete})
+        Assert.DoesNotContain(strName, IO.File.ReadAllText(strPath))
     End Sub
 End Class
