@@ -25,89 +25,27 @@ Module AgendaToolbox
         NewAddEvent.txtEvent.Text = "Encrypted event looks like this -> " & eventhash
     End Sub
 
-    Private Function GenerateKey(ByVal events As String, _
-        ByVal pass As String) As String
-        Dim sTemp As String
-        Dim sKey As String
-        Dim iSeed As Integer
-        Dim iTemp As Integer
-        Dim iKey As Integer
-        Dim iTotal As Integer
-        Dim i As Integer
-        Dim iL As Integer
-
-        sTemp = events + pass
-
-        iL = -255 'negative causes greater change in key
-        sTemp = sTemp
-        iSeed = Len(sTemp) * 9999 'estimate of reasonable seed
-
-        For i = 1 To Len(sTemp)
-            sKey = Mid$(sTemp, i, 1)
-            iTemp = iTemp + Asc(sKey)
-        Next
-
-        For i = 1 To Len(sTemp)
-            Do
-                iSeed = iSeed + 1
-            Loop Until IsPrime(iSeed) 'must use prime number as seed
-        Next
-
-        For i = 1 To Len(sTemp)
-            sKey = Mid$(sTemp, i, 1) 'sequential key digit
-            iKey = CInt((Asc(sKey) * iL) / i + _
-                        (Asc(sKey) + 1) + _
-                        (iTemp Mod iSeed))
-            If iKey < 0 Then iKey = iKey * -1
-            iTotal = iTotal + iKey
-            iL = Asc(sKey) + i
-        Next
-
-        Return CStr(iTotal)
+    ''' <summary>
+    ''' PBKDF2 turns the password alone, with the salt, into a 256-bit AES key.
+    ''' </summary>
+    Private Function GenerateKey(ByVal pass As String, ByVal salt() As Byte) As Byte()
+        Using kdf As New Security.Cryptography.Rfc2898DeriveBytes(pass, salt, 100000, Security.Cryptography.HashAlgorithmName.SHA256)
+            Return kdf.GetBytes(32)
+        End Using
     End Function
 
-    Private Function IsPrime(ByVal lValue As Long) As Boolean
-        Dim i As Long
-        Dim lMod As Long
-        Dim lCount As Long
-        lValue = Math.Abs(lValue)
-
-        If lValue Mod 2 <> 0 Then
-            For i = 1 To lValue
-                lMod = lValue Mod i
-                If lMod Then
-                    lCount = lCount + 1
-                End If
-            Next
-
-            IsPrime = (lCount = lValue - 2)
-        End If
-    End Function
-
+    ''' <summary>
+    ''' AES with a key from the password and a new random salt and IV, which lead the ciphertext in
+    ''' the Base64 result so that the password can decrypt it.
+    ''' </summary>
     Private Function EncryptIt(ByVal events As String, ByVal pass As String) As String
-        Dim iKey As Integer
-        Dim i As Integer
-        Dim sTemp As String
-        Dim sKey As String
-        Dim iRange As Integer
-
-        EncryptIt = ""
-
-        sKey = GenerateKey(events, pass)
-
-        iRange = Len(sKey + events) * 9999
-
-        Do
-            iRange = iRange + 1
-        Loop Until IsPrime(iRange)
-
-        For i = 1 To Len(events)
-            sTemp = Mid$(events, i, 1)
-            iKey = (Asc(sTemp) + sKey + i + Len(events) + Len(sKey) + iKey)
-
-            EncryptIt = EncryptIt + CStr(iKey)
-
-        Next
+        Dim bSalt(15) As Byte
+        Dim bEvent() As Byte = Text.Encoding.UTF8.GetBytes(events)
+        Using rng As New Security.Cryptography.RNGCryptoServiceProvider(), aesEvent As Security.Cryptography.Aes = Security.Cryptography.Aes.Create()
+            rng.GetBytes(bSalt)
+            aesEvent.Key = GenerateKey(pass, bSalt)
+            Return Convert.ToBase64String(bSalt.Concat(aesEvent.IV).Concat(aesEvent.CreateEncryptor().TransformFinalBlock(bEvent, 0, bEvent.Length)).ToArray())
+        End Using
     End Function
 
 End Module

@@ -2,7 +2,7 @@ Imports Sticky_Notes.NET.AgendaToolbox
 
 Public Class frmAddAgenda
     Private Sub txtPassword_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPassword.GotFocus
-        txtPassword.Text = ""
+        If txtPassword.Text = "Type your password now" Then txtPassword.Text = ""
         txtPassword.PasswordChar = "*"
 
     End Sub

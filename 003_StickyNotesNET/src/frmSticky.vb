@@ -19,6 +19,7 @@ Public Class frmSticky
     End Sub
 
     Private Sub frmSticky_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        fadeOutTimer.Dispose()
         Me.Dispose()
     End Sub
 

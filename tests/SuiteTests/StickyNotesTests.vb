@@ -113,7 +113,14 @@ Public Class StickyNotesTests
         fnCaption = AnswerNextDialog()
         frmEvent.cmdSave.PerformClick()
         Assert.Equal("Encrypting Event Description", fnCaption())
-        Assert.Matches("^Encrypted event looks like this -> \d+$", frmEvent.txtEvent.Text)
+        Assert.StartsWith("Encrypted event looks like this -> ", frmEvent.txtEvent.Text)
+        ' The password alone decrypts it, with the salt and IV that lead it.
+        Dim bytData() As Byte = Convert.FromBase64String(frmEvent.txtEvent.Text.Substring(35))
+        Using kdf As New Security.Cryptography.Rfc2898DeriveBytes("secret", bytData.Take(16).ToArray(), 100000, Security.Cryptography.HashAlgorithmName.SHA256), aesEvent As Security.Cryptography.Aes = Security.Cryptography.Aes.Create()
+            aesEvent.Key = kdf.GetBytes(32)
+            aesEvent.IV = bytData.Skip(16).Take(16).ToArray()
+            Assert.Equal("Enter event here", Text.Encoding.UTF8.GetString(aesEvent.CreateDecryptor().TransformFinalBlock(bytData, 32, bytData.Length - 32)))
+        End Using
 
         frmEvent.Cancel.PerformClick()
         Assert.True(frmEvent.IsDisposed)
