@@ -200,7 +200,9 @@ Partial Public Class TabForm
         g.DrawLine(Pens.Black, 1, 0, 21, 18)
         g.DrawLine(Pens.Black, 69, 18, 89, 0)
 
-        g.Dispose()
+        path_main.Dispose()
+        path_ear.Dispose()
+        myPen.Dispose()
 
         ' Loaded is raised on the first paint. Its handler sets boolLoaded, so it fires only once
         ' per tab.
