@@ -204,7 +204,6 @@ Public Class ShadeForm
     Protected Sub timerExpand_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timerExpand.Tick
         Opacity = 1
         TopMost = True
-        Dim hwnd As Int32 = Me.Handle.ToInt32
         ' Growth stops within half a step of NewHeight. With NewHeight 300 and speed 4, a height
         ' of 296 grows to 300, and the next tick stops the timer.
         If Height + intSpeed / 2 < intHeight Then

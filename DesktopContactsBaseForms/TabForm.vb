@@ -217,9 +217,7 @@ Partial Public Class TabForm
 
     Public Sub GoLighter()
         'lightens if frmTab is on top
-        Dim test As System.Drawing.Color
         ' The setting must be a colour name that Color.FromName recognises, such as "DimGray".
-        test = System.Drawing.Color.FromName(ConfigurationManager.AppSettings("ActiveTabColor"))
         Me.BackColor = System.Drawing.Color.FromName(ConfigurationManager.AppSettings("ActiveTabColor"))
         LoadFont()
         Me.Refresh()
@@ -227,8 +225,6 @@ Partial Public Class TabForm
 
     Public Sub GoDarker()
         'darkens if frmTab is behind background window, loads proper background color based on darkness
-        Dim test As System.Drawing.Color
-        test = System.Drawing.Color.FromName(ConfigurationManager.AppSettings("InactiveTabColor"))
         Me.BackColor = System.Drawing.Color.FromName(ConfigurationManager.AppSettings("InactiveTabColor"))
         LoadFont()
         Me.Refresh()
@@ -290,7 +286,7 @@ Partial Public Class TabForm
             GoLighter()
         End If
 
-        Dim fsConfig As New System.IO.FileStream(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\TabFont.xml", IO.FileMode.Open)
+        Dim fsConfig As New System.IO.FileStream(strFontPath, IO.FileMode.Open)
         fsConfig.Close()
 
     End Sub

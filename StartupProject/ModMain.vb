@@ -6,9 +6,9 @@ Module ModMain
     ''' Start.Main makes the enabled tabs and runs their message loop on this thread.
     ''' </summary>
     Public Sub Main()
-        Dim strApp As Start
-        strApp = New Start()
-        strApp.Main()
+        Dim objStart As Start
+        objStart = New Start()
+        objStart.Main()
     End Sub
 
 End Module

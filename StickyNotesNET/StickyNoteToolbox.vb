@@ -2,7 +2,7 @@ Imports System.IO
 Module StickyNoteToolbox
     Public intNoteNumber As Integer
     Private RestoredStickies() As String
-    Private StickyDirectory As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments.ToString
+    Private StickyDirectory As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
     Private StickyFile As String = "snsave.net"
     ''' <summary>
     ''' The save file lives in the user's Documents folder.
@@ -13,9 +13,9 @@ Module StickyNoteToolbox
     ''' Each call opens a separate note window, and nothing keeps a reference to it.
     ''' </summary>
     Public Function CreateQuickSticky(Optional ByVal strText As String = "")
-        Dim temp As New frmSticky
-        temp.txtStickyNote.Text = strText
-        temp.Show()
+        Dim frmNote As New frmSticky
+        frmNote.txtStickyNote.Text = strText
+        frmNote.Show()
         Return 0
     End Function
     Public Sub RestoreStickyNotes()

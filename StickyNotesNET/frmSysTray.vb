@@ -8,9 +8,8 @@ Public Class frmSysTray
         CreateQuickSticky() 'did this one first so it will pop up over anything else.
         CreateAgendaForm()
         RestoreStickyNotes()
-        Dim tempProcess As New Process()
         ' The companion program must sit next to this executable, or Process.Start throws.
-        Diagnostics.Process.Start(Application.StartupPath + "\\" + "Startup Project.exe")
+        Diagnostics.Process.Start(Application.StartupPath + "\Startup Project.exe")
 
     End Sub
 
