@@ -38,10 +38,10 @@ Public Class frmContacts
     Private Sub grdContacts_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdContacts.MouseEnter
         Me.Activate()
         grdContacts.Focus()
-        MyBase.Form1_MouseEntered(sender, e)
+        MyBase.ShadeForm_MouseEntered(sender, e)
     End Sub
 
     Private Sub grdContacts_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdContacts.MouseLeave
-        MyBase.Form1_MouseLeave(sender, e)
+        MyBase.ShadeForm_MouseLeave(sender, e)
     End Sub
 End Class

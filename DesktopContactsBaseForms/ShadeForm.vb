@@ -111,7 +111,7 @@ Public Class ShadeForm
     End Sub
 
 
-    Protected Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Protected Sub ShadeForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' A close that does not come through this class's Close is cancelled and only hides the
         ' form by setting Opacity to 0.
         If Not boolClose Then
@@ -122,7 +122,7 @@ Public Class ShadeForm
     End Sub
 
 
-    Protected Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Protected Sub ShadeForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim hwnd As Int32 = Me.Handle.ToInt32
         Dim originalExStyle As Integer = GetWindowLong(hwnd, -20)
         ' -20 selects the extended window style and 128 is the tool-window bit, which keeps the
@@ -141,20 +141,20 @@ Public Class ShadeForm
     End Sub
 
 
-    Protected Sub Form1_MouseEntered(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
+    Protected Sub ShadeForm_MouseEntered(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
         boolMouseOnMe = True
         timerFade.Enabled = False
         Expand()
     End Sub
 
-    Protected Sub Form1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
+    Protected Sub ShadeForm_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         boolMouseOnMe = False
         If boolRetractOnMouseLeave Then
             timerFade.Enabled = True
         End If
     End Sub
 
-    Protected Sub frmNotes_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
+    Protected Sub ShadeForm_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
         If boolRetractOnDeactivate Then
             ' The form retracts on deactivation only when it is fully shown.
             If Me.Opacity = 1 Then

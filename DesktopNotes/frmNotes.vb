@@ -6,21 +6,21 @@ Public Class frmNotes
     Dim boolSave As Boolean = False
     Dim boolLocalLoaded As Boolean = False
     Dim strPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\notes.rtf"
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmNotes_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Clearing the flag stops a pending tick from writing again after this final save.
         boolSave = False
         Me.richText1.RichTextBox.SaveFile(strPath, RichTextBoxStreamType.RichText)
-        MyBase.Form1_FormClosing(sender, e)
+        MyBase.ShadeForm_FormClosing(sender, e)
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNotes_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.NewHeight = 432
         Me.RetractOnMouseLeave = False
         If IO.File.Exists(strPath) Then
             Me.richText1.RichTextBox.LoadFile(strPath)
         End If
         boolLocalLoaded = True
-        MyBase.Form1_Load(sender, e)
+        MyBase.ShadeForm_Load(sender, e)
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
@@ -34,7 +34,7 @@ Public Class frmNotes
 
 
     Private Sub richText1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles richText1.MouseLeft
-        MyBase.Form1_MouseLeave(sender, e)
+        MyBase.ShadeForm_MouseLeave(sender, e)
     End Sub
 
     Private Sub richText1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles richText1.TextChanged
@@ -47,6 +47,6 @@ Public Class frmNotes
     Private Sub richText1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles richText1.MouseEntered
         Me.Activate()
         richText1.Focus()
-        MyBase.Form1_MouseEntered(sender, e)
+        MyBase.ShadeForm_MouseEntered(sender, e)
     End Sub
 End Class
