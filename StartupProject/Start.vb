@@ -11,8 +11,6 @@ Class Start
     WithEvents tabContacts As Object
     WithEvents tabNotes As Object
 
-    Dim intNextLeft As Integer
-
     Dim collTabs As New Collection
 #End Region 'DECL
 
@@ -75,8 +73,7 @@ Class Start
 
         If Not tabContacts Is Nothing Then
             ' Places notes 180 pixels left of contacts, e.g. contacts at 500 puts notes at 320.
-            intNextLeft = tabContacts.Left - 180
-            tabNotes.Left = intNextLeft
+            tabNotes.Left = tabContacts.Left - 180
         End If
 
         ' Blocks this thread until the notes panel closes; the loop serves the contacts tab too.
