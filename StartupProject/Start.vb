@@ -1,6 +1,5 @@
 Imports System.Configuration
 Imports System.Reflection
-Imports System.Threading
 Class Start
 
 #Region "Declarations"
@@ -41,8 +40,6 @@ Class Start
         arrEvents(1) = tabContacts.GetType().GetEvent("ResetConfig")
         arrEvents(1).AddEventHandler(tabContacts, System.Delegate.CreateDelegate(arrEvents(1).EventHandlerType, Me, "LoadConfigs"))
 
-        tabContacts.CheckForIllegalCrossThreadCalls = False
-
         ' The notes tab's message loop serves this tab too; without it, this tab runs the loop.
         If System.Configuration.ConfigurationManager.AppSettings("ShowNotes") = "True" Then
             tabContacts.Show()
@@ -64,12 +61,6 @@ Class Start
         arrEvents(1).AddEventHandler(tabNotes, System.Delegate.CreateDelegate(arrEvents(1).EventHandlerType, Me, "tabNotes_Load"))
         arrEvents(2) = tabNotes.GetType().GetEvent("ResetConfig")
         arrEvents(2).AddEventHandler(tabNotes, System.Delegate.CreateDelegate(arrEvents(2).EventHandlerType, Me, "LoadConfigs"))
-
-        ' Yields once; the contacts tab, when shown, was already made on this thread, before the
-        ' position check below.
-        Thread.Sleep(0)
-
-        tabNotes.CheckForIllegalCrossThreadCalls = False
 
         If Not tabContacts Is Nothing Then
             ' Places notes 180 pixels left of contacts, e.g. contacts at 500 puts notes at 320.
