@@ -35,11 +35,7 @@ Module Desktop
     End Function
 
     Public Sub Pump(ByVal intMilliseconds As Integer)
-        Dim swWait As Stopwatch = Stopwatch.StartNew()
-        Do While swWait.ElapsedMilliseconds < intMilliseconds
-            Application.DoEvents()
-            Threading.Thread.Sleep(5)
-        Loop
+        WaitFor(Function() False, intMilliseconds)
     End Sub
 
     Public Function WaitFor(ByVal fnDone As Func(Of Boolean), Optional ByVal intMilliseconds As Integer = 10000) As Boolean
